@@ -5,7 +5,8 @@ Public Class HelperTests
     Implements IDisposable
 
     Private Shared ReadOnly Root As String = Path.GetFullPath(Path.Combine(AppContext.BaseDirectory, "..", "..", "..", ".."))
-    Private Shared ReadOnly Configuration As String = New DirectoryInfo(AppContext.BaseDirectory).Parent.Name
+    ' The helper built in the same configuration as these tests (tests/bin/CONFIGURATION/net10.0).
+    Private Shared ReadOnly Exe As String = Path.Combine(Root, "src", "bin", New DirectoryInfo(AppContext.BaseDirectory).Parent.Name, "net48", "MzUltimateToolsHelper.exe")
     Private ReadOnly Started As New List(Of Process)
 
     Private Function StartTool(ByVal Name As String) As Process
@@ -19,7 +20,6 @@ Public Class HelperTests
     End Function
 
     Private Function RunHelper(ByVal Argument As String) As Integer
-        Dim Exe As String = Path.Combine(Root, "src", "bin", Configuration, "net48", "MzUltimateToolsHelper.exe")
         Using p As Process = Process.Start("xvfb-run", "-a mono " & Exe & " " & Argument)
             Assert.True(p.WaitForExit(30000), "the helper did not end by itself")
             Return p.ExitCode
